@@ -31,14 +31,7 @@ Public Class fNavegadorTile
 
         Application.EnableVisualStyles()
 
-        Dim iBool As Short
-        Dim stData As String
-        Dim stHora As String
-        Dim stEstacao As String
-        Dim stTentativas As String
-        Dim stMsg As String
         Dim bOpenAtivado As Boolean
-        Dim iRet As Short
 
         ''Inicialização do navegador Humanus
         If Not CRNavLib.Main() Then
@@ -47,16 +40,9 @@ Public Class fNavegadorTile
         End If
 
         ''Login na aplicação
-        stData = ""
-        stHora = ""
-        stEstacao = ""
-        stTentativas = ""
-        stMsg = ""
         bOpenAtivado = False
 
         bLoad = True
-
-        Dim stNroModuloOpcao As String = ""
 
         Application.DoEvents()
 
@@ -91,6 +77,32 @@ Public Class fNavegadorTile
             VBLibrary.VB6Methods.Unload6(Me)
             Exit Sub
         End If
+
+        Call sInicializaNavegador()
+
+    End Sub
+
+    ''' <summary>
+    ''' The rest of Load, once the licence check has passed.
+    ''' </summary>
+    Private Sub sInicializaNavegador()
+        On Error Resume Next
+
+        Dim iBool As Short
+        Dim stData As String
+        Dim stHora As String
+        Dim stEstacao As String
+        Dim stTentativas As String
+        Dim stMsg As String
+        Dim iRet As Short
+
+        stData = ""
+        stHora = ""
+        stEstacao = ""
+        stTentativas = ""
+        stMsg = ""
+
+        Dim stNroModuloOpcao As String = ""
 
         ''Boot Misc
         If Not CR77Lib.CR_f77BootUp() Then

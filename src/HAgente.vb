@@ -1,0 +1,16 @@
+''' <summary>
+''' The person an approval e-mail goes to.
+''' </summary>
+Public Class HAgente
+    Public Nome As String
+    Public Email As String
+End Class
+
+Public Class HCadAprovacao
+End Class
+
+Public Class HAprovacao
+End Class
+
+Public Class HAprovacoes
+End Class

@@ -1,0 +1,34 @@
+' Stand-in for the maker's module CR77LibWAPI (Windows window calls): a module's window is the
+' process started from the executable that CR_vModulo gives, found through /proc.
+Public Module CR77LibWAPI
+
+    ''' <summary>The ids of the running processes started from the executables of the modules that pTeste picks.</summary>
+    Private Function ProcessosDoModulo(pTeste As Func(Of String, Boolean)) As List(Of Integer)
+        Dim ids As New List(Of Integer)
+        For Each m In CR77Lib.CR_vModulo
+            If m.Exec = "" OrElse Not pTeste(m.Nome) Then Continue For
+            Dim arquivo = "/" & m.Exec.Replace("\", "/").Split("/"c).Last()
+            For Each pasta In IO.Directory.GetDirectories("/proc")
+                Try
+                    Dim linha = IO.File.ReadAllText(pasta & "/cmdline").Split(ChrW(0))
+                    If linha.Take(2).Any(Function(a) a.EndsWith(arquivo, StringComparison.OrdinalIgnoreCase)) Then ids.Add(CInt(IO.Path.GetFileName(pasta)))
+                Catch ex As Exception
+                End Try
+            Next
+        Next
+        Return ids
+    End Function
+
+    Public Function CR_f76Executando(pNome As String) As Boolean
+        Return ProcessosDoModulo(Function(n) n = pNome).Count > 0
+    End Function
+
+    Public Sub CR_sFechaModulo(pTitulo As String)
+        For Each id In ProcessosDoModulo(Function(n) n.StartsWith(pTitulo))
+            Try
+                Process.GetProcessById(id).Kill()
+            Catch ex As Exception
+            End Try
+        Next
+    End Sub
+End Module
