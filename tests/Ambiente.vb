@@ -10,6 +10,11 @@ Public Module Ambiente
 
     Public Sub Inicia()
         If HSIS.BDConexao Is Nothing Then Assert.True(CRNavLib.Main())
+        For Each tabela In {"OPCAO_MODULO", "PARAM_GEF", "PARAM_ESOCIAL", "AUDITORIA", "ESTACAO_LOGOUT", "EMAIL_FILA", "AVISO_SISTEMA"}
+            Sql("DELETE FROM " & tabela)
+        Next
+        Sql("UPDATE SISTEMA SET sisInicializado = 1")
+        Sql("INSERT IGNORE INTO ACESSO_MODULO SELECT 'ADMIN', modNro FROM MODULO")
         CRNavLib.REGAPP = New TD_RegApp(20) {}
         CRNavLib.gfLoginOK = False
         Assert.True(CR77LibLogin.CR_f77Login(False, False, "ADMIN"))
@@ -79,9 +84,15 @@ End Class
 ''' <summary>Every test class starts from the logged-in session, one test at a time.</summary>
 <Collection("Sessão")>
 Public MustInherit Class TesteSessao
+    Implements IDisposable
+
     Protected ReadOnly Dialogo As New Dialogos
 
     Public Sub New()
         Ambiente.Inicia()
+    End Sub
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        Dialogo.Dispose()
     End Sub
 End Class
