@@ -48,13 +48,28 @@ Public Module Ambiente
         Return pObjeto.GetType().GetMethod(pNome, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(pObjeto, pArgs)
     End Function
 
+    ''' <summary>The arguments that the executable was started with, once it has written them.</summary>
+    Public Function Argumentos(pCaminho As String) As String
+        For i = 1 To 100
+            If IO.File.Exists(pCaminho & ".args") AndAlso IO.File.ReadAllText(pCaminho & ".args") <> "" Then Return IO.File.ReadAllText(pCaminho & ".args").Trim()
+            Threading.Thread.Sleep(50)
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>The registry manager, on the key of the confirm flag (mode 0 reads the flag).</summary>
+    Public Function Registro() As CRRegMgr80.CRRegistry
+        CRNavLib.NAV_sTrataFlagConfirmacao(0)
+        Return CR77Lib.oRegistry
+    End Function
+
     Public Sub Campo(pObjeto As Object, pNome As String, pValor As Object)
         pObjeto.GetType().GetField(pNome, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(pObjeto, pValor)
     End Sub
 
-    ''' <summary>An executable that runs until it is ended.</summary>
+    ''' <summary>An executable that writes its arguments beside it, then runs until it is ended.</summary>
     Public Sub Executavel(pCaminho As String)
-        IO.File.WriteAllText(pCaminho, "#!/bin/sh" & vbLf & "sleep 60" & vbLf)
+        IO.File.WriteAllText(pCaminho, "#!/bin/sh" & vbLf & "echo ""$@"" > ""$0.args""" & vbLf & "sleep 60" & vbLf)
         Process.Start("chmod", "+x " & pCaminho).WaitForExit()
     End Sub
 End Module

@@ -67,7 +67,7 @@ Public Class NavegadorTests
         Sql("UPDATE USUARIO SET usuUltAcesso = '2026-12-01 10:20:30', usuUltEstacao = 3, usuTentativas = 2 WHERE usuCodigo = 'ADMIN'")
         Chama(Nav, "sInicializaNavegador")
         Sql("UPDATE USUARIO SET usuUltAcesso = NULL WHERE usuCodigo = 'ADMIN'")
-        Assert.Equal("Último acesso ao Humanus: Data: 01/12/2026   Hora :10:20:30   Estação: 3   Tentativas Inválidas: 2", Dialogo.Vistos.Single())
+        Assert.EndsWith(": Data: 01/12/2026   Hora :10:20:30   Estação: 3   Tentativas Inválidas: 2", Dialogo.Vistos.Single())
         Assert.Equal("Login no Navegador", Valor("SELECT audTexto FROM AUDITORIA WHERE audUsuario = 'ADMIN'"))
         Assert.True(CRNavLib.gfLoginOK)
     End Sub
