@@ -6,14 +6,9 @@ Public Class AtualizacaoTests
 
     Private ReadOnly Nav As fNavegadorTile = NovoNavegador()
     Private ReadOnly Servidor As Process
-    Private ReadOnly Porta80 As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 80)
     Private ReadOnly Remoto As String = Pasta & "ftp/"
 
     Public Sub New()
-        Try
-            Porta80.Start()
-        Catch ex As Net.Sockets.SocketException
-        End Try
         For Each remota In {"Bin", "Help", "Relats", "BD", "Docs"}
             IO.Directory.CreateDirectory(Remoto & remota)
         Next
@@ -29,7 +24,6 @@ Public Class AtualizacaoTests
     Public Overrides Sub Dispose()
         MyBase.Dispose()
         Servidor.Kill()
-        Porta80.Stop()
         Nav.Dispose()
         Sql("UPDATE USUARIO SET usuAdmAtualizacoes = 0")
     End Sub
