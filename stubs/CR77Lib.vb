@@ -82,8 +82,10 @@ Public Module CR77Lib
         End Try
     End Function
 
+    ''' <summary>Sets the session's help file to pArquivo in the installation's help folder, and gives its path.</summary>
     Public Function CR_f76SetCaminhoAjuda(pArquivo As String) As String
-        Return IO.Path.Combine(HSIS.DiretorioRoot, "Help", pArquivo)
+        HSIS.HelpFile = IO.Path.Combine(HSIS.DiretorioRoot, "Help", pArquivo)
+        Return HSIS.HelpFile
     End Function
 
     ''' <summary>Shows the wait message on a thread of its own until that thread is ended.</summary>

@@ -5,7 +5,7 @@ Public Class ModulosTests
     Private ReadOnly Nav As fNavegadorTile = NovoNavegador()
 
     Public Sub New()
-        For Each exe In {"CRCAD80.exe", "CRTRN80.exe", "PrvSoc77_2500.exe"}
+        For Each exe In {"CRCAD80.exe", "CRCSB80.exe", "CRTRN80.exe", "PrvSoc77_2500.exe"}
             Executavel(Pasta & "bin/" & exe)
         Next
         Nav.Show()
@@ -17,7 +17,7 @@ Public Class ModulosTests
         MyBase.Dispose()
         CRNavLib.gfLoginOK = False
         Nav.Dispose()
-        For Each titulo In {"Cadastros Gerais 8.0", "Treinamentos 8.0", "Processos Legais 8.0"}
+        For Each titulo In {"Cadastros Gerais 8.0", "Cargos, Salários e Benefícios Básicos 8.0", "Treinamentos 8.0", "Processos Legais 8.0"}
             CR77LibWAPI.CR_sFechaModulo(titulo)
         Next
     End Sub
@@ -31,6 +31,10 @@ Public Class ModulosTests
         Nav.btCadGer.PerformClick()
         Threading.Thread.Sleep(500)
         Assert.False(IO.File.Exists(Pasta & "bin/CRCAD80.exe.args"))
+
+        Nav.cms_Opening(Nav.ContextMenuStrip1, New ToolStripItemClickedEventArgs(Nav.ContextMenuStrip1.Items("menuItem_05")))
+        Assert.NotNull(Argumentos(Pasta & "bin/CRCSB80.exe"))
+        Assert.True(CRNavLib.REGAPP(4).Ativo)
     End Sub
 
     <Fact>

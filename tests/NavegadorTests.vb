@@ -47,6 +47,7 @@ Public Class NavegadorTests
         Assert.Equal(12, menu.Count)
         Assert.Contains("Cargos, Salários e Benefícios Básicos 8.0", menu)
         Assert.Contains("Treinamentos 8.0", menu)
+        Assert.NotNull(Nav.ContextMenuStrip1.Items("menuItem_05").Image)
         Assert.DoesNotContain("Cadastros Gerais 8.0", menu)
         Assert.Equal("&Sair", menu.Last())
     End Sub
