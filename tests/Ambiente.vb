@@ -11,10 +11,10 @@ Public Module Ambiente
     Public Sub Inicia()
         If HSIS.BDConexao Is Nothing Then Assert.True(CRNavLib.Main())
         For Each tabela In {"OPCAO_MODULO", "PARAM_GEF", "PARAM_ESOCIAL", "AUDITORIA", "ESTACAO_LOGOUT", "EMAIL_FILA", "AVISO_SISTEMA"}
-            Sql("DELETE FROM " & tabela)
+            Consulta("DELETE FROM " & tabela)
         Next
-        Sql("UPDATE SISTEMA SET sisInicializado = 1")
-        Sql("INSERT IGNORE INTO ACESSO_MODULO SELECT 'ADMIN', modNro FROM MODULO")
+        Consulta("UPDATE SISTEMA SET sisInicializado = 1")
+        Consulta("INSERT IGNORE INTO ACESSO_MODULO SELECT 'ADMIN', modNro FROM MODULO")
         CRNavLib.REGAPP = New TD_RegApp(20) {}
         CRNavLib.gfLoginOK = False
         Assert.True(CR77LibLogin.CR_f77Login(False, False, "ADMIN"))
@@ -24,17 +24,14 @@ Public Module Ambiente
         HSIS.DiretorioRoot = Pasta
     End Sub
 
-    Public Function Sql(pSQL As String, ParamArray pValores() As Object) As ADODB.Recordset
-        Return HSIS.BDConexao.ExecuteParams(pSQL, pValores)
-    End Function
-
+    ''' <summary>As CR77Lib.Valor, but a failed query fails the test.</summary>
     Public Function Valor(pSQL As String, ParamArray pValores() As Object) As String
-        Dim rs = Sql(pSQL, pValores)
+        Dim rs = Consulta(pSQL, pValores)
         Return If(rs.EOF, "", "" & rs.Fields(0).Value)
     End Function
 
     Public Sub Opcao(pOpcao As Integer, pValor As String)
-        Sql("REPLACE INTO OPCAO_MODULO VALUES (@p0, @p1, @p2)", SCR_MOD_GERENCIA, pOpcao, pValor)
+        Consulta("REPLACE INTO OPCAO_MODULO VALUES (@p0, @p1, @p2)", SCR_MOD_GERENCIA, pOpcao, pValor)
     End Sub
 
     ''' <summary>The navigator with its Load unhooked: the test calls what follows the licence check.</summary>

@@ -5,8 +5,8 @@ Public Class AprovacaoTests
     Private ReadOnly Cad As New HCadAprovacaoStatus
 
     Public Sub New()
-        Sql("DELETE FROM WEB_APROVACAO_STATUS")
-        Sql("REPLACE INTO MATRICULA_EXTERNA VALUES (100, '1', '1'), (101, '11', '1'), (102, '12', '1'), (103, '13', '3')")
+        Consulta("DELETE FROM WEB_APROVACAO_STATUS")
+        Consulta("REPLACE INTO MATRICULA_EXTERNA VALUES (100, '1', '1'), (101, '11', '1'), (102, '12', '1'), (103, '13', '3')")
         ' Routine 4: person 100 waits at levels 1 and 2, person 101 at level 1; person 102 was approved.
         Linha(4, 1, 10, 100, 200, Nothing)
         Linha(4, 2, 10, 100, 201, Nothing)
@@ -15,7 +15,7 @@ Public Class AprovacaoTests
     End Sub
 
     Private Sub Linha(pRotina As Integer, pNivel As Integer, pNroReq As Integer, pRequisitado As Integer, pAprov As Integer, pDataAprov As Object)
-        Sql("INSERT INTO WEB_APROVACAO_STATUS VALUES (@p0, @p1, @p2, 50, @p3, '2026-12-01', @p4, @p5, 2)", pRotina, pNivel, pNroReq, pRequisitado, pAprov, pDataAprov)
+        Consulta("INSERT INTO WEB_APROVACAO_STATUS VALUES (@p0, @p1, @p2, 50, @p3, '2026-12-01', @p4, @p5, 2)", pRotina, pNivel, pNroReq, pRequisitado, pAprov, pDataAprov)
     End Sub
 
     <Fact>
@@ -41,7 +41,7 @@ Public Class AprovacaoTests
     <Fact>
     Public Sub NivelAbertoAnteriorSeguraALinha()
         Assert.Throws(Of ArgumentOutOfRangeException)(Function() Cad.Busca(4, 201, 0, -1).Item(0))
-        Sql("UPDATE WEB_APROVACAO_STATUS SET DataAprov = NOW() WHERE Nivel = 1 AND CodPessoaRequisitado = 100")
+        Consulta("UPDATE WEB_APROVACAO_STATUS SET DataAprov = NOW() WHERE Nivel = 1 AND CodPessoaRequisitado = 100")
         Assert.Equal(2, Cad.Busca(4, 201, 0, -1).Item(0).Nivel)
     End Sub
 

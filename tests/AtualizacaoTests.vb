@@ -16,7 +16,7 @@ Public Class AtualizacaoTests
         Servidor = Process.Start(New ProcessStartInfo("mono", String.Join(" ", IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FtpServer.exe"), Remoto, "YOUR_FTP_USER", "YOUR_FTP_PASSWORD")) With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Servidor.StandardOutput.ReadLine()
         IO.Directory.CreateDirectory(Pasta & "Updater")
-        Sql("UPDATE USUARIO SET usuAdmAtualizacoes = 1 WHERE usuCodigo = 'ADMIN'")
+        Consulta("UPDATE USUARIO SET usuAdmAtualizacoes = 1 WHERE usuCodigo = 'ADMIN'")
         Nav.Show()
         Opcao(27, "1")
     End Sub
@@ -25,7 +25,7 @@ Public Class AtualizacaoTests
         MyBase.Dispose()
         Servidor.Kill()
         Nav.Dispose()
-        Sql("UPDATE USUARIO SET usuAdmAtualizacoes = 0")
+        Consulta("UPDATE USUARIO SET usuAdmAtualizacoes = 0")
     End Sub
 
     ''' <summary>Shown again, as a user of the Brazilian culture that the listing's dates are read in.</summary>

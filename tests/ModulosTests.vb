@@ -39,11 +39,11 @@ Public Class ModulosTests
 
     <Fact>
     Public Sub ProcessosLegaisPeloParametroDoESocial()
-        Sql("INSERT INTO PARAM_ESOCIAL VALUES (8, '2')")
+        Consulta("INSERT INTO PARAM_ESOCIAL VALUES (8, '2')")
         Nav.btProc.PerformClick()
         Assert.StartsWith("Aviso: ", Dialogo.Vistos.Single())
         Assert.False(CRNavLib.REGAPP(11).Ativo)
-        Sql("DELETE FROM PARAM_ESOCIAL")
+        Consulta("DELETE FROM PARAM_ESOCIAL")
         Dialogo.Respostas.Enqueue(DialogResult.Yes)
         Nav.btProc.PerformClick()
         Assert.StartsWith("Confirmação de versão eSocial", Dialogo.Vistos.Last())
@@ -136,8 +136,8 @@ Public Class ModulosTests
 
     <Fact>
     Public Sub EmailDePendenciaDoPortal()
-        Sql("REPLACE INTO PESSOA_PESS VALUES (100, 'Ana Souza', NULL), (200, 'Bruno Lima', 'bruno@localhost'), (201, 'Carla Dias', '')")
-        Sql("REPLACE INTO MATRICULA_EXTERNA VALUES (100, '0042', '1')")
+        Consulta("REPLACE INTO PESSOA_PESS VALUES (100, 'Ana Souza', NULL), (200, 'Bruno Lima', 'bruno@localhost'), (201, 'Carla Dias', '')")
+        Consulta("REPLACE INTO MATRICULA_EXTERNA VALUES (100, '0042', '1')")
         Dim status As New HAprovacaoStatus With {.CodPessoaAprov = 200, .RotinaDesc = "Currículo - Curso", .DataEnvio = New Date(2026, 12, 1)}
         Assert.Equal(0, Nav.MandaEmail80("1", 1, "Empresa", 100, status, ""))
         Assert.Equal("bruno@localhost", Valor("SELECT emfPara FROM EMAIL_FILA"))

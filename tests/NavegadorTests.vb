@@ -13,7 +13,7 @@ Public Class NavegadorTests
 
     <Fact>
     Public Sub SistemaNaoInicializado()
-        Sql("UPDATE SISTEMA SET sisInicializado = 0")
+        Consulta("UPDATE SISTEMA SET sisInicializado = 0")
         Chama(Nav, "sInicializaNavegador")
         Assert.StartsWith("Inicialização: O sistema não foi inicializado", Dialogo.Vistos.Single())
         Assert.True(Nav.IsDisposed)
@@ -32,7 +32,7 @@ Public Class NavegadorTests
 
     <Fact>
     Public Sub ListaDeModulos()
-        Sql("DELETE FROM ACESSO_MODULO WHERE acmModulo = @p0", SCR_MOD_CADASTROS_GERAIS)
+        Consulta("DELETE FROM ACESSO_MODULO WHERE acmModulo = @p0", SCR_MOD_CADASTROS_GERAIS)
         Executavel(Pasta & "bin/CRCRL80.exe")
         Executavel(Pasta & "bin/CRTRN80.exe")
         Nav.Show()
@@ -55,7 +55,7 @@ Public Class NavegadorTests
     <Fact>
     Public Sub Opcao3EParametro6()
         Opcao(3, "1")
-        Sql("INSERT INTO PARAM_GEF VALUES (6, 'CST0042')")
+        Consulta("INSERT INTO PARAM_GEF VALUES (6, 'CST0042')")
         Chama(Nav, "ListaModulos")
         Assert.Equal("Rescisão", CRNavLib.REGAPP(13).Titulo)
         Assert.False(Nav.btRegra.Enabled)
@@ -65,9 +65,9 @@ Public Class NavegadorTests
     <Fact>
     Public Sub UltimoAcessoEAuditoria()
         Opcao(9, "1")
-        Sql("UPDATE USUARIO SET usuUltAcesso = '2026-12-01 10:20:30', usuUltEstacao = 3, usuTentativas = 2 WHERE usuCodigo = 'ADMIN'")
+        Consulta("UPDATE USUARIO SET usuUltAcesso = '2026-12-01 10:20:30', usuUltEstacao = 3, usuTentativas = 2 WHERE usuCodigo = 'ADMIN'")
         Chama(Nav, "sInicializaNavegador")
-        Sql("UPDATE USUARIO SET usuUltAcesso = NULL WHERE usuCodigo = 'ADMIN'")
+        Consulta("UPDATE USUARIO SET usuUltAcesso = NULL WHERE usuCodigo = 'ADMIN'")
         Assert.EndsWith(": Data: 01/12/2026   Hora :10:20:30   Estação: 3   Tentativas Inválidas: 2", Dialogo.Vistos.Single())
         Assert.Equal("Login no Navegador", Valor("SELECT audTexto FROM AUDITORIA WHERE audUsuario = 'ADMIN'"))
         Assert.True(CRNavLib.gfLoginOK)
@@ -76,7 +76,7 @@ Public Class NavegadorTests
     <Fact>
     Public Sub AvisoDeAlteracoesNaPrimeiraAtivacao()
         Opcao(18, "ADMIN")
-        Sql("INSERT INTO AVISO_SISTEMA (avsDescricao) VALUES ('Nova tabela de INSS')")
+        Consulta("INSERT INTO AVISO_SISTEMA (avsDescricao) VALUES ('Nova tabela de INSS')")
         Campo(Nav, "bLoad", True)
         Dialogo.Respostas.Enqueue(DialogResult.Yes)
         Chama(Nav, "fNavegadorTile_Activated", Nav, EventArgs.Empty)
@@ -98,17 +98,17 @@ Public Class NavegadorTests
 
     <Fact>
     Public Sub LimpezaDoPortal()
-        Sql("DELETE FROM WEB_APROVACAO_STATUS")
-        Sql("DELETE FROM WEB_PESSOA_DADO")
-        Sql("REPLACE INTO MATRICULA_EXTERNA VALUES (300, '30', '3'), (301, '31', '1'), (302, '32', '3')")
-        Sql("INSERT INTO WEB_APROVACAO_STATUS (Rotina, Nivel, NroReq, CodPessoaRequis, CodPessoaRequisitado, DataAprov) VALUES (2, 1, 1, 50, 300, NULL), (2, 1, 1, 50, 301, NULL), (2, 1, 1, 50, 302, NOW()), (1, 1, 1, 50, 310, NULL)")
-        Sql("INSERT INTO WEB_PESSOA_DADO VALUES (310), (311)")
+        Consulta("DELETE FROM WEB_APROVACAO_STATUS")
+        Consulta("DELETE FROM WEB_PESSOA_DADO")
+        Consulta("REPLACE INTO MATRICULA_EXTERNA VALUES (300, '30', '3'), (301, '31', '1'), (302, '32', '3')")
+        Consulta("INSERT INTO WEB_APROVACAO_STATUS (Rotina, Nivel, NroReq, CodPessoaRequis, CodPessoaRequisitado, DataAprov) VALUES (2, 1, 1, 50, 300, NULL), (2, 1, 1, 50, 301, NULL), (2, 1, 1, 50, 302, NOW()), (1, 1, 1, 50, 310, NULL)")
+        Consulta("INSERT INTO WEB_PESSOA_DADO VALUES (310), (311)")
         Dim contagem = Function() Valor("SELECT COUNT(*) FROM WEB_APROVACAO_STATUS") & "/" & Valor("SELECT GROUP_CONCAT(CodPessoa) FROM WEB_PESSOA_DADO")
 
         Chama(Nav, "sVerificaEmailsPortal")
         Assert.Equal("4/310,311", contagem())
 
-        Sql("INSERT INTO PARAM_GEF VALUES (6, 'CST0222')")
+        Consulta("INSERT INTO PARAM_GEF VALUES (6, 'CST0222')")
         Assert.True(CR77LibLogin.CR_f77Login(False, False, "ADMIN"))
         Chama(Nav, "sVerificaEmailsPortal")
         Assert.Equal("3/310", contagem())
