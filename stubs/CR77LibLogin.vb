@@ -65,14 +65,14 @@ Public Module CR77LibLogin
         Try
             If Trim(pUsuario) = "" Then pUsuario = InputBox("Usuário:", "Login")
             If Trim(pUsuario) = "" Then Return False
-            Dim rs = HSIS.BDConexao.ExecuteParams("SELECT usuCodigo, usuNome, usuNivel, usuCodEmpresa FROM USUARIO WHERE usuCodigo = @p0", Trim(pUsuario))
+            Dim rs = CR77Lib.Consulta("SELECT usuCodigo, usuNome, usuNivel, usuCodEmpresa FROM USUARIO WHERE usuCodigo = @p0", Trim(pUsuario))
             If rs.EOF Then Return False
             HSIS.UsrNome = rs.Fields("usuCodigo").Value
             HSIS.UsrNomeNivel = rs.Fields("usuNome").Value
             HSIS.UsrNivel = rs.Fields("usuNivel").Value
             HSIS.CodEmpresa = "" & rs.Fields("usuCodEmpresa").Value
             CR77Lib.oFAD.CR_fGetParamGEF(0, "", 0, 6, HSIS.CustomID)
-            rs = HSIS.BDConexao.ExecuteParams("INSERT INTO SESSAO (sesUsuario, sesEstacao, sesConfirmaEnc, sesInicio) VALUES (@p0, @p1, @p2, NOW()); SELECT LAST_INSERT_ID() AS id", HSIS.UsrNome, HSIS.NroEstacao, mConfirmaEncModulo)
+            rs = CR77Lib.Consulta("INSERT INTO SESSAO (sesUsuario, sesEstacao, sesConfirmaEnc, sesInicio) VALUES (@p0, @p1, @p2, NOW()); SELECT LAST_INSERT_ID() AS id", HSIS.UsrNome, HSIS.NroEstacao, mConfirmaEncModulo)
             mCodSessao = rs.Fields("id").Value
             pOpenAtivado = True
             Return True
@@ -83,7 +83,7 @@ Public Module CR77LibLogin
 
     Public Sub CR_s77LogOut()
         Try
-            HSIS.BDConexao.ExecuteParams("UPDATE SESSAO SET sesFim = NOW() WHERE sesCodigo = @p0", mCodSessao)
+            CR77Lib.Consulta("UPDATE SESSAO SET sesFim = NOW() WHERE sesCodigo = @p0", mCodSessao)
             HSIS.BDConexao.Close()
         Catch ex As Exception
         End Try

@@ -4,17 +4,15 @@ Public Module CR77LibWAPI
 
     ''' <summary>The ids of the running processes started from the executables of the modules that pTeste picks.</summary>
     Private Function ProcessosDoModulo(pTeste As Func(Of String, Boolean)) As List(Of Integer)
+        Dim arquivos = CR77Lib.CR_vModulo.Where(Function(m) m.Exec <> "" AndAlso pTeste(m.Nome)).Select(Function(m) "/" & m.Exec.Replace("\", "/").Split("/"c).Last()).ToList()
         Dim ids As New List(Of Integer)
-        For Each m In CR77Lib.CR_vModulo
-            If m.Exec = "" OrElse Not pTeste(m.Nome) Then Continue For
-            Dim arquivo = "/" & m.Exec.Replace("\", "/").Split("/"c).Last()
-            For Each pasta In IO.Directory.GetDirectories("/proc")
-                Try
-                    Dim linha = IO.File.ReadAllText(pasta & "/cmdline").Split(ChrW(0))
-                    If linha.Take(2).Any(Function(a) a.EndsWith(arquivo, StringComparison.OrdinalIgnoreCase)) Then ids.Add(CInt(IO.Path.GetFileName(pasta)))
-                Catch ex As Exception
-                End Try
-            Next
+        If arquivos.Count = 0 Then Return ids
+        For Each pasta In IO.Directory.GetDirectories("/proc")
+            Try
+                Dim linha = IO.File.ReadAllText(pasta & "/cmdline").Split(ChrW(0))
+                If linha.Take(2).Any(Function(a) arquivos.Any(Function(f) a.EndsWith(f, StringComparison.OrdinalIgnoreCase))) Then ids.Add(CInt(IO.Path.GetFileName(pasta)))
+            Catch ex As Exception
+            End Try
         Next
         Return ids
     End Function
