@@ -29,9 +29,7 @@ Public Class AtualizacaoTests
     End Sub
 
     ''' <summary>Shown again, as a user of the Brazilian culture that the listing's dates are read in.</summary>
-    ''' <summary>Shown again, as a user of the Brazilian culture that the listing's dates are read in.</summary>
     Private Sub Verifica()
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("pt-BR")
         Chama(Nav, "fNavegadorTile_Shown", Nav, EventArgs.Empty)
     End Sub
