@@ -24,8 +24,7 @@ Module CRNavLib
 
     Public tokenHandle As New IntPtr(0)
     ''' <summary>
-    ''' Returns False only when the configuration or connection call reports failure. An exception
-    ''' thrown inside them is caught, and Main still returns True.
+    ''' Returns False when the configuration or connection call reports failure or throws.
     ''' </summary>
     Function Main() As Boolean
         Dim vLoginOK As Boolean
@@ -74,6 +73,8 @@ Module CRNavLib
             End If
 
         Catch e As Exception
+            Main = False
+            Exit Function
         End Try
 
         ' Reset on every path that reaches this line, whatever vLoginOK held.

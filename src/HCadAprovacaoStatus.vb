@@ -274,9 +274,8 @@ Public Class HCadAprovacaoStatus
     'esta função vai notificar o próximo nível do aviso de pendencia da rotina a "N" vezes
     Public Sub Notifica(pAprovacaoStatus As CRNav.HAprovacaoStatus)
         ' The counter is written as the in-memory Notificacao plus one, so 2 becomes 3 and the
-        ' stored value is not reread. The UPDATE matches on Rotina, Nivel and CodPessoaRequisitado
-        ' only, so every row sharing those three values gets that count. Errors are caught and not
-        ' raised.
+        ' stored value is not reread. The UPDATE matches the same five-part key, so only that row
+        ' gets the count. Errors are caught and not raised.
         Dim vSQL As String
 
         Try
@@ -288,7 +287,9 @@ Public Class HCadAprovacaoStatus
                     vSQL = vSQL & " WHERE "
                     vSQL = vSQL & " Rotina = " & .Rotina
                     vSQL = vSQL & " AND Nivel = " & .Nivel
+                    vSQL = vSQL & " AND CodPessoaRequis = " & .CodPessoaRequis
                     vSQL = vSQL & " AND CodPessoaRequisitado = " & .CodPessoaRequisitado
+                    vSQL = vSQL & " AND NroReq = " & .NroReq
                 End With
 
                 HSIS.BDConexao.Execute(vSQL, , -1)

@@ -984,6 +984,10 @@ Public Class fNavegadorTile
 
         Catch ex As Exception
             bArquivoDesatualizado = False
+        Finally
+            If Not (IsNothing(resp)) Then
+                resp.Close()
+            End If
         End Try
 
         Return bArquivoDesatualizado
@@ -1373,7 +1377,9 @@ Public Class fNavegadorTile
         Catch ex As Exception
             VBLibrary.VB6Methods.MsgBox6(Err.Number & "-" & ex.Message, MsgBoxStyle.Critical, "Erro")
         Finally
-            oRecordset.Close()
+            If Not oRecordset Is Nothing Then
+                oRecordset.Close()
+            End If
         End Try
 
         Return lnReturn
@@ -1432,7 +1438,9 @@ Public Class fNavegadorTile
         Catch ex As Exception
             VBLibrary.VB6Methods.MsgBox6(Err.Number & "-" & ex.Message, MsgBoxStyle.Critical, "Erro")
         Finally
-            oRecordset.Close()
+            If Not oRecordset Is Nothing Then
+                oRecordset.Close()
+            End If
         End Try
 
     End Function
@@ -1503,6 +1511,7 @@ Public Class fNavegadorTile
                                                pAssunto, pConteudo, 10, True)
 
         Catch ex As Exception
+            Throw
         End Try
     End Sub
 

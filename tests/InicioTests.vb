@@ -59,10 +59,16 @@ Public Class InicioTests
         For Each arquivo In IO.Directory.GetFiles(AppDomain.CurrentDomain.BaseDirectory)
             IO.File.Copy(arquivo, copia & IO.Path.GetFileName(arquivo))
         Next
-        IO.File.WriteAllText(copia & "CRNav.exe.config", IO.File.ReadAllText(copia & "CRNav.exe.config").Replace("Server=localhost", "Server=localhost;Port=1"))
+        Dim config = IO.File.ReadAllText(copia & "CRNav.exe.config")
+        IO.File.WriteAllText(copia & "CRNav.exe.config", config.Replace("Server=localhost", "Server=localhost;Port=1"))
         Dim programa = Inicia("/ADMIN", copia)
         Confirma(Janela("Conex"))
         Assert.True(programa.WaitForExit(20000))
         Assert.Equal("", Sessao())
+
+        ' A configuration that can't be read closes it as well, before a user is asked for.
+        IO.File.WriteAllText(copia & "CRNav.exe.config", config.Replace("</appSettings>", ""))
+        programa = Inicia("", copia)
+        Assert.True(programa.WaitForExit(20000))
     End Sub
 End Class
