@@ -502,7 +502,7 @@ Public Class fNavegadorTile
                                          Nothing, Nothing, "menuItem_00")
         menuItem.Tag = -1
         ContextMenuStrip1.Items.Add(menuItem)
-        AddHandler ContextMenuStrip1.ItemClicked, AddressOf cms_Opening
+        AddHandler ContextMenuStrip1.ItemClicked, AddressOf ContextMenuStrip1_ItemClicked
 
         VisualBasic6_Support.App6.HelpFile = CR77LibLogin.HSIS.HelpFile
 
@@ -557,7 +557,7 @@ Public Class fNavegadorTile
         End Select
     End Function
 
-    Public Sub cms_Opening(sender As Object, e As ToolStripItemClickedEventArgs)
+    Public Sub ContextMenuStrip1_ItemClicked(sender As Object, e As ToolStripItemClickedEventArgs)
         If IsNumeric(e.ClickedItem.Tag) And Val(e.ClickedItem.Tag) = -1 Then
             Me.Close()
         ElseIf IsNumeric(e.ClickedItem.Tag) And Val(e.ClickedItem.Tag) >= 0 Then

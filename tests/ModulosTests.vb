@@ -32,7 +32,7 @@ Public Class ModulosTests
         Threading.Thread.Sleep(500)
         Assert.False(IO.File.Exists(Pasta & "bin/CRCAD80.exe.args"))
 
-        Nav.cms_Opening(Nav.ContextMenuStrip1, New ToolStripItemClickedEventArgs(Nav.ContextMenuStrip1.Items("menuItem_05")))
+        Nav.ContextMenuStrip1_ItemClicked(Nav.ContextMenuStrip1, New ToolStripItemClickedEventArgs(Nav.ContextMenuStrip1.Items("menuItem_05")))
         Assert.NotNull(Argumentos(Pasta & "bin/CRCSB80.exe"))
         Assert.True(CRNavLib.REGAPP(4).Ativo)
     End Sub
@@ -76,7 +76,7 @@ Public Class ModulosTests
     <Fact>
     Public Sub SairDoMenuDaBandeja()
         Dialogo.Respostas.Enqueue(DialogResult.Yes)
-        Nav.cms_Opening(Nav.ContextMenuStrip1, New ToolStripItemClickedEventArgs(Nav.ContextMenuStrip1.Items.Cast(Of ToolStripItem).Last()))
+        Nav.ContextMenuStrip1_ItemClicked(Nav.ContextMenuStrip1, New ToolStripItemClickedEventArgs(Nav.ContextMenuStrip1.Items.Cast(Of ToolStripItem).Last()))
         Assert.StartsWith("Confirmação de Saída: Tem certeza", Dialogo.Vistos.Single())
         Assert.True(Nav.IsDisposed)
         Assert.Equal("Logout no Navegador", Valor("SELECT audTexto FROM AUDITORIA"))
