@@ -756,10 +756,10 @@ Public Class fNavegadorTile
     End Sub
 
     Private Sub btOpcional01_Click(sender As Object, e As EventArgs) Handles btOpcional01.Click
-        GetNroModOpcional(sender)
+        sAbreModuloOpcional(sender)
     End Sub
 
-    Private Sub GetNroModOpcional(bt As Button)
+    Private Sub sAbreModuloOpcional(bt As Button)
         If bt.Text.IndexOf("Orçamento") > -1 Then
             sAbreModulo(0)
         End If
@@ -793,39 +793,39 @@ Public Class fNavegadorTile
     End Sub
 
     Private Sub btOpcional02_Click(sender As Object, e As EventArgs) Handles btOpcional02.Click
-        GetNroModOpcional(sender)
+        sAbreModuloOpcional(sender)
     End Sub
 
     Private Sub btOpcional03_Click(sender As Object, e As EventArgs) Handles btOpcional03.Click
-        GetNroModOpcional(sender)
+        sAbreModuloOpcional(sender)
     End Sub
 
     Private Sub btOpcional04_Click(sender As Object, e As EventArgs) Handles btOpcional04.Click
-        GetNroModOpcional(sender)
+        sAbreModuloOpcional(sender)
     End Sub
 
     Private Sub btOpcional05_Click(sender As Object, e As EventArgs) Handles btOpcional05.Click
-        GetNroModOpcional(sender)
+        sAbreModuloOpcional(sender)
     End Sub
 
     Private Sub btOpcional06_Click(sender As Object, e As EventArgs) Handles btOpcional06.Click
-        GetNroModOpcional(sender)
+        sAbreModuloOpcional(sender)
     End Sub
 
     Private Sub btOpcional07_Click(sender As Object, e As EventArgs) Handles btOpcional07.Click
-        GetNroModOpcional(sender)
+        sAbreModuloOpcional(sender)
     End Sub
 
     Private Sub btOpcional08_Click(sender As Object, e As EventArgs) Handles btOpcional08.Click
-        GetNroModOpcional(sender)
+        sAbreModuloOpcional(sender)
     End Sub
 
     Private Sub btOpcional09_Click(sender As Object, e As EventArgs) Handles btOpcional09.Click
-        GetNroModOpcional(sender)
+        sAbreModuloOpcional(sender)
     End Sub
 
     Private Sub btOpcional10_Click(sender As Object, e As EventArgs) Handles btOpcional10.Click
-        GetNroModOpcional(sender)
+        sAbreModuloOpcional(sender)
     End Sub
 
     Private Sub callBalloonTip(ByVal title As String, ByVal text As String, ByVal minutes As Short)
