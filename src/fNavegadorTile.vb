@@ -348,10 +348,10 @@ Public Class fNavegadorTile
         On Error Resume Next
 
         Dim bCorpore4RM As Boolean
-        Dim iRet As Int16
+        Dim iIndexModulo As Int16
         Dim lcIntegracaoCorpore As String = ""
 
-        iRet = CR77Lib.oFAD.CR_fGetOpcaoModulo(SCR_MOD_GERENCIA, 3, lcIntegracaoCorpore)
+        CR77Lib.oFAD.CR_fGetOpcaoModulo(SCR_MOD_GERENCIA, 3, lcIntegracaoCorpore)
 
         If lcIntegracaoCorpore = "1" Then
             bCorpore4RM = True
@@ -377,25 +377,25 @@ Public Class fNavegadorTile
 
             .CR_UserID = CR77LibLogin.HSIS.UsrNome
             .CR_UserSupervisor = CR77LibLogin.HSIS.UsrNivel
-            For iRet = 0 To VBLibrary.VB6ArrayMethods.UBound6(CRNavLib.REGAPP, 1)
+            For iIndexModulo = 0 To VBLibrary.VB6ArrayMethods.UBound6(CRNavLib.REGAPP, 1)
 
                 ' Somente se o nome de usuário estiver no segurança de nível de
                 ' usuário, definir a madeira disponível do módulo.
-                If .CR_UsuarioTemAcesso(CR77LibLogin.HSIS.UsrNome, CRNavLib.REGAPP(iRet).NroModulo) = 1 Then
+                If .CR_UsuarioTemAcesso(CR77LibLogin.HSIS.UsrNome, CRNavLib.REGAPP(iIndexModulo).NroModulo) = 1 Then
 
                     ''se tiver a integracao ativa nao exibe o sistema de ferias
-                    If bCorpore4RM And (CRNavLib.REGAPP(iRet).NroModulo = 9) Then
-                        CRNavLib.REGAPP(iRet).Liberado = False
+                    If bCorpore4RM And (CRNavLib.REGAPP(iIndexModulo).NroModulo = 9) Then
+                        CRNavLib.REGAPP(iIndexModulo).Liberado = False
                     Else
-                        CRNavLib.REGAPP(iRet).Liberado = True
+                        CRNavLib.REGAPP(iIndexModulo).Liberado = True
                         ' Se for um módulo opcional, assim sendo não possui uma opção
                         ' de menu estática, então tem que ser montado e adicionado.
 
-                        If Not CR77Lib.CR_vModulo(CRNavLib.REGAPP(iRet).NroModulo).Opcional Then
+                        If Not CR77Lib.CR_vModulo(CRNavLib.REGAPP(iIndexModulo).NroModulo).Opcional Then
 
-                            img = BuscaIcone(iRet)
-                            menuItem = New ToolStripMenuItem(CR77Lib.CR_vModulo(CRNavLib.REGAPP(iRet).NroModulo).Nome, img, Nothing, "menuItem_" & String.Concat("0", CRNavLib.REGAPP(iRet).NroModulo.ToString).Substring(CRNavLib.REGAPP(iRet).NroModulo.ToString.Length - 1, 2))
-                            menuItem.Tag = iRet
+                            img = BuscaIcone(iIndexModulo)
+                            menuItem = New ToolStripMenuItem(CR77Lib.CR_vModulo(CRNavLib.REGAPP(iIndexModulo).NroModulo).Nome, img, Nothing, "menuItem_" & String.Concat("0", CRNavLib.REGAPP(iIndexModulo).NroModulo.ToString).Substring(CRNavLib.REGAPP(iIndexModulo).NroModulo.ToString.Length - 1, 2))
+                            menuItem.Tag = iIndexModulo
                             ContextMenuStrip1.Items.Add(menuItem)
 
                         End If
@@ -406,11 +406,11 @@ Public Class fNavegadorTile
 
                     ' O usuário não possui acesso ao módulo, então estamos excluíndo do programa.
 
-                    CRNavLib.REGAPP(iRet).Liberado = False
+                    CRNavLib.REGAPP(iIndexModulo).Liberado = False
 
                 End If
 
-            Next iRet
+            Next iIndexModulo
 
         End With
 
@@ -419,14 +419,14 @@ Public Class fNavegadorTile
 
         iOpcional = 1
 
-        For iRet = 0 To VBLibrary.VB6ArrayMethods.UBound6(CRNavLib.REGAPP, 1)
+        For iIndexModulo = 0 To VBLibrary.VB6ArrayMethods.UBound6(CRNavLib.REGAPP, 1)
 
-            If CRNavLib.REGAPP(iRet).Liberado Then
+            If CRNavLib.REGAPP(iIndexModulo).Liberado Then
 
                 ' O módulo pode ser iniciado
 
-                If CR77Lib.CR_vModulo(CRNavLib.REGAPP(iRet).NroModulo).Opcional Then
-                    If VBLibrary.VB6Methods.Dir6(CR77LibLogin.HSIS.DiretorioRoot & CR77Lib.CR_vModulo(CRNavLib.REGAPP(iRet).NroModulo).Exec, FileAttribute.Normal) <> "" And CRNavLib.REGAPP(iRet).Liberado Then
+                If CR77Lib.CR_vModulo(CRNavLib.REGAPP(iIndexModulo).NroModulo).Opcional Then
+                    If VBLibrary.VB6Methods.Dir6(CR77LibLogin.HSIS.DiretorioRoot & CR77Lib.CR_vModulo(CRNavLib.REGAPP(iIndexModulo).NroModulo).Exec, FileAttribute.Normal) <> "" And CRNavLib.REGAPP(iIndexModulo).Liberado Then
 
                         'Definir a opção de menu
                         Dim ctrl As Control
@@ -434,15 +434,15 @@ Public Class fNavegadorTile
                             If TypeOf (ctrl) Is Button Then
                                 If ctrl.Name.IndexOf("tOpcional") > 0 Then
                                     If ctrl.Name.Substring(ctrl.Name.Length - 2) = ("0" & iOpcional).ToString.Substring(("0" & iOpcional).Length - 2) And ctrl.Text = "" Then
-                                        img = BuscaIcone(iRet)
-                                        CType(ctrl, Button).Text = CRNavLib.REGAPP(iRet).Titulo
+                                        img = BuscaIcone(iIndexModulo)
+                                        CType(ctrl, Button).Text = CRNavLib.REGAPP(iIndexModulo).Titulo
                                         CType(ctrl, Button).Visible = True
                                         CType(ctrl, Button).Image = img
                                         iOpcional = iOpcional + 1
-                                        If CR77Lib.CR_vModulo(CRNavLib.REGAPP(iRet).NroModulo).Opcional Then
+                                        If CR77Lib.CR_vModulo(CRNavLib.REGAPP(iIndexModulo).NroModulo).Opcional Then
 
-                                            menuItem = New ToolStripMenuItem(CR77Lib.CR_vModulo(CRNavLib.REGAPP(iRet).NroModulo).Nome, img, Nothing, "menuItem_" & String.Concat("0", CRNavLib.REGAPP(iRet).NroModulo.ToString).Substring(CRNavLib.REGAPP(iRet).NroModulo.ToString.Length - 1, 2))
-                                            menuItem.Tag = iRet
+                                            menuItem = New ToolStripMenuItem(CR77Lib.CR_vModulo(CRNavLib.REGAPP(iIndexModulo).NroModulo).Nome, img, Nothing, "menuItem_" & String.Concat("0", CRNavLib.REGAPP(iIndexModulo).NroModulo.ToString).Substring(CRNavLib.REGAPP(iIndexModulo).NroModulo.ToString.Length - 1, 2))
+                                            menuItem.Tag = iIndexModulo
                                             ContextMenuStrip1.Items.Add(menuItem)
 
                                         End If
@@ -460,9 +460,9 @@ Public Class fNavegadorTile
             Else
 
                 ' Desativar ctrls
-                If Not CR77Lib.CR_vModulo(CRNavLib.REGAPP(iRet).NroModulo).Opcional Then
+                If Not CR77Lib.CR_vModulo(CRNavLib.REGAPP(iIndexModulo).NroModulo).Opcional Then
 
-                    Select Case CRNavLib.REGAPP(iRet).NroModulo
+                    Select Case CRNavLib.REGAPP(iIndexModulo).NroModulo
 
                         Case SCR_MOD_CADASTROS_GERAIS
                             btCadGer.Enabled = False
@@ -494,7 +494,7 @@ Public Class fNavegadorTile
 
             Application.DoEvents()
 
-        Next iRet
+        Next iIndexModulo
 
         ' Exibir o menu de popup
 
@@ -653,12 +653,12 @@ Public Class fNavegadorTile
 
     End Sub
 
-    Private Sub sAbreModulo(ByVal iNroModulo As Integer)
+    Private Sub sAbreModulo(ByVal iIndexModulo As Integer)
 
         Dim stParamGenericoValue As String = ""
 
         Try
-            If Not CR77LibWAPI.CR_f76Executando(CR77Lib.CR_vModulo(CRNavLib.REGAPP(iNroModulo).NroModulo).Nome) Then
+            If Not CR77LibWAPI.CR_f76Executando(CR77Lib.CR_vModulo(CRNavLib.REGAPP(iIndexModulo).NroModulo).Nome) Then
 
                 Dim strConexao As String = " /" & CR77LibLogin.HConexLoginAtivo.FonteDados
                 strConexao = strConexao & "/" & CR77LibLogin.HConexLoginAtivo.NroEstacao
@@ -668,7 +668,7 @@ Public Class fNavegadorTile
 
                 Dim pStartInfo As ProcessStartInfo
 
-                If CRNavLib.REGAPP(iNroModulo).NroModulo = SCR_MOD_PROC_LEGAIS Then
+                If CRNavLib.REGAPP(iIndexModulo).NroModulo = SCR_MOD_PROC_LEGAIS Then
 
                     stParamGenericoValue = CR77Lib.oModObj.CR_fGetParamGlobalESocial(8)
 
@@ -686,7 +686,7 @@ Public Class fNavegadorTile
                         End If
                     End If
                 Else
-                    pStartInfo = New System.Diagnostics.ProcessStartInfo(CR77LibLogin.HSIS.DiretorioRoot & CR77Lib.CR_vModulo(CRNavLib.REGAPP(iNroModulo).NroModulo).Exec)
+                    pStartInfo = New System.Diagnostics.ProcessStartInfo(CR77LibLogin.HSIS.DiretorioRoot & CR77Lib.CR_vModulo(CRNavLib.REGAPP(iIndexModulo).NroModulo).Exec)
                 End If
 
                 pStartInfo.WindowStyle = ProcessWindowStyle.Maximized
@@ -696,7 +696,7 @@ Public Class fNavegadorTile
                 pStartInfo.RedirectStandardError = True
                 llHnd = Process.Start(pStartInfo).Handle
 
-                CRNavLib.REGAPP(iNroModulo).Ativo = True
+                CRNavLib.REGAPP(iIndexModulo).Ativo = True
                 Application.DoEvents()
 
             End If
