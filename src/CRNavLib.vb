@@ -145,7 +145,6 @@ L1:
 
         On Error Resume Next
         Dim vValor As String = ""
-        Dim fCRNav_sTrataFlagConfirmacao As Short
 
         Dim vCR_Registry As CRRegMgr80.CRRegistry
 
@@ -165,10 +164,10 @@ L1:
                 giConfEncModulo = 0
             End If
         ElseIf pModo = 1 And giConfEncModulo = 1 Then
-            fCRNav_sTrataFlagConfirmacao = vCR_Registry.CR_GravaValor("Aplicativo", "ConfirmaFechamModulo", "0")
+            vCR_Registry.CR_GravaValor("Aplicativo", "ConfirmaFechamModulo", "0")
         Else
             If giConfEncModulo = 1 Then
-                fCRNav_sTrataFlagConfirmacao = vCR_Registry.CR_GravaValor("Aplicativo", "ConfirmaFechamModulo", "1")
+                vCR_Registry.CR_GravaValor("Aplicativo", "ConfirmaFechamModulo", "1")
             End If
         End If
         vCR_Registry = Nothing

@@ -44,11 +44,7 @@ Public Class HCadAprovacaoStatus
     ''' no ORDER BY, so the database decides which row comes first.
     ''' </summary>
     Public Function BuscaProximoAprovador(pAprovacaoStatus As CRNav.HAprovacaoStatus, pCodPessoaRequisitado As Long, pNroReq As Integer) As HAprovacaoStatus
-        Dim mAprovacaoStatus As CRNav.HAprovacaoStatus
-
-        mAprovacaoStatus = fBuscaProximo(pAprovacaoStatus.Rotina, pAprovacaoStatus.Nivel, 0, pAprovacaoStatus.CodPessoaRequis, pCodPessoaRequisitado, pNroReq).Item(0)
-
-        BuscaProximoAprovador = mAprovacaoStatus
+        BuscaProximoAprovador = fBuscaProximo(pAprovacaoStatus.Rotina, pAprovacaoStatus.Nivel, 0, pAprovacaoStatus.CodPessoaRequis, pCodPessoaRequisitado, pNroReq).Item(0)
     End Function
 
     ''' <summary>

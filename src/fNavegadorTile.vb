@@ -88,7 +88,6 @@ Public Class fNavegadorTile
     Private Sub sInicializaNavegador()
         On Error Resume Next
 
-        Dim iBool As Short
         Dim stData As String
         Dim stHora As String
         Dim stEstacao As String
@@ -142,12 +141,6 @@ Public Class fNavegadorTile
         CR77Lib.oFAD.CR_fGetOpcaoModulo(SCR_MOD_GERENCIA, 9, stNroModuloOpcao)
 
         If Trim(stNroModuloOpcao) = "1" Then
-            iBool = 1
-        Else
-            iBool = 0
-        End If
-
-        If iBool = 1 Then
 
             iRet = CR77Lib.oModObj.CR_f77BuscaUltimoAcesso(CR77LibLogin.HSIS.UsrNome, stData, stHora, stEstacao, stTentativas)
 
@@ -167,9 +160,7 @@ Public Class fNavegadorTile
         Dim stIDUserAvisou As String
 
         If bLoad Then
-            Dim iRet As Int16
-
-            iRet = CR77Lib.oFAD.CR_fGetOpcaoModulo(SCR_MOD_GERENCIA, 18, stIDUserAvisou)
+            CR77Lib.oFAD.CR_fGetOpcaoModulo(SCR_MOD_GERENCIA, 18, stIDUserAvisou)
 
             bLoad = False
 
@@ -1043,16 +1034,15 @@ Public Class fNavegadorTile
         Dim bEmailAtu As Boolean = False
         Dim sEmailAuto1 As String = ""
         Dim sEmailAuto2 As String = ""
-        Dim iRet As Int16
         Dim sParamGenericoValue As String = ""
 
-        iRet = CR77Lib.oFAD.CR_fGetOpcaoModulo(SCR_MOD_GERENCIA, 26, sEmailAuto1)
+        CR77Lib.oFAD.CR_fGetOpcaoModulo(SCR_MOD_GERENCIA, 26, sEmailAuto1)
         CR77Lib.oFAD.CR_fGetParamGEF(0, "", 0, 6, sParamGenericoValue)
 
         Try
 
             ''verificar se o usuario esta configurado para receber atualizacao por email
-            iRet = CR77Lib.oFAD.CR_fGetOpcaoModulo(SCR_MOD_GERENCIA, 27, sEmailAuto2)
+            CR77Lib.oFAD.CR_fGetOpcaoModulo(SCR_MOD_GERENCIA, 27, sEmailAuto2)
 
             Dim oUsr As New CRSegMgr80.Usuario
             With oUsr
