@@ -5,12 +5,3 @@ Public Class HAgente
     Public Nome As String
     Public Email As String
 End Class
-
-Public Class HCadAprovacao
-End Class
-
-Public Class HAprovacao
-End Class
-
-Public Class HAprovacoes
-End Class

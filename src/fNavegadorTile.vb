@@ -1174,14 +1174,6 @@ Public Class fNavegadorTile
 
     Private Sub sVerificaEmailsPortal()
 
-        Dim oAprovacaoStatusCAD As New HCadAprovacaoStatus
-        Dim oAprovacaoStatus As New HAprovacaoStatus
-        Dim oAprovacaoStatus02 As New HAprovacaoStatus
-        Dim oAprovacoesStatus As New HAprovacoesStatus
-        Dim oAprovacao As New HCadAprovacao
-        Dim oAprovacao02 As New HAprovacao
-        Dim oAprovacoes As New HAprovacoes
-
         Dim iRotina As Int16 = 0
 
         Try
@@ -1407,7 +1399,6 @@ Public Class fNavegadorTile
 
         Dim oRecordset As ADODB.Recordset
         Dim lcSQL As String
-        Dim oConexao As New ADODB.Connection
 
         Try
 
