@@ -137,7 +137,7 @@ Public Class HCadAprovacaoStatus
                     Objeto.CodPessoaAprov = 0 & RS.Fields("CodPessoaAprov").Value
                     Objeto.DataAprov = "" & RS.Fields("DataAprov").Value
                     Objeto.Notificacao = 0 & RS.Fields("Notificacao").Value
-                    Objeto.RotinaDesc = fGetDescRotina(RS.Fields("Rotina").Value) & ""
+                    Objeto.RotinaDesc = fGetDescRotina(RS.Fields("Rotina").Value)
 
                     Saida.Inclui(Objeto)
                 End If
@@ -207,7 +207,7 @@ Public Class HCadAprovacaoStatus
                     Objeto.CodPessoaAprov = 0 & RS.Fields("CodPessoaAprov").Value
                     Objeto.DataAprov = "" & RS.Fields("DataAprov").Value
                     Objeto.Notificacao = 0 & RS.Fields("Notificacao").Value
-                    Objeto.RotinaDesc = fGetDescRotina(RS.Fields("Rotina").Value) & ""
+                    Objeto.RotinaDesc = fGetDescRotina(RS.Fields("Rotina").Value)
 
                     Saida.Inclui(Objeto)
                 End If

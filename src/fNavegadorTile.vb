@@ -424,10 +424,10 @@ Public Class fNavegadorTile
                         For Each ctrl In Me.tlpModulosOpcionais.Controls
                             If TypeOf (ctrl) Is Button Then
                                 If ctrl.Name.IndexOf("tOpcional") > 0 Then
-                                    If ctrl.Name.Substring(ctrl.Name.Length - 2) = ("0" & iOpcional).ToString.Substring(("0" & iOpcional).Length - 2) And ctrl.Text = "" Then
+                                    If ctrl.Name.Substring(ctrl.Name.Length - 2) = ("0" & iOpcional).Substring(("0" & iOpcional).Length - 2) And ctrl.Text = "" Then
                                         img = BuscaIcone(iIndexModulo)
-                                        CType(ctrl, Button).Text = CRNavLib.REGAPP(iIndexModulo).Titulo
-                                        CType(ctrl, Button).Visible = True
+                                        ctrl.Text = CRNavLib.REGAPP(iIndexModulo).Titulo
+                                        ctrl.Visible = True
                                         CType(ctrl, Button).Image = img
                                         iOpcional = iOpcional + 1
                                         If CR77Lib.CR_vModulo(CRNavLib.REGAPP(iIndexModulo).NroModulo).Opcional Then
@@ -1049,7 +1049,7 @@ Public Class fNavegadorTile
                 .Codigo = CR77LibLogin.HSIS.UsrNome & ""
                 .Busca(False)
                 If .Retorno = 0 Then
-                    bEmailAtu = IIf(.AdmAtualizacoes = 1, True, False)
+                    bEmailAtu = (.AdmAtualizacoes = 1)
                 End If
             End With
 
