@@ -1054,7 +1054,7 @@ Public Class fNavegadorTile
             End With
 
             ''rodar email de pendencias portal
-            System.Threading.ThreadPool.QueueUserWorkItem(AddressOf CR_fVerificaEmailsPend)
+            System.Threading.ThreadPool.QueueUserWorkItem(AddressOf CR_sVerificaEmailsPend)
 
             If sEmailAuto2.Trim = "1" And bEmailAtu Then
 
@@ -1498,12 +1498,11 @@ Public Class fNavegadorTile
 
 #End Region
 
-    <STAThread()>
-    Private Function CR_fVerificaEmailsPend() As System.Threading.Thread
+    Private Sub CR_sVerificaEmailsPend()
         On Error Resume Next
 
         Call sVerificaEmailsPortal()
 
-    End Function
+    End Sub
 
 End Class
