@@ -1,4 +1,4 @@
-''' <summary>J24 to J27: the program's own approval queries, NAV_CheckVersao and fGetDescRotina.</summary>
+''' <summary>The program's own approval queries, NAV_CheckVersao and fGetDescRotina.</summary>
 Public Class AprovacaoTests
     Inherits TesteSessao
 

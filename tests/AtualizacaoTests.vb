@@ -1,6 +1,6 @@
 Imports System.Globalization
 
-''' <summary>J17 to J19: the update check against the FTP stand-in, the updater and the panel.</summary>
+''' <summary>The update check against the FTP stand-in, the updater and the panel.</summary>
 Public Class AtualizacaoTests
     Inherits TesteSessao
 

@@ -1,4 +1,4 @@
-''' <summary>J1 to J3: the program's start as a user runs it, mono CRNav.exe with a command line, under the display.</summary>
+''' <summary>The program's start as a user runs it, mono CRNav.exe with a command line, under the display.</summary>
 Public Class InicioTests
     Inherits TesteSessao
 

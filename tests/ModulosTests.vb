@@ -1,4 +1,4 @@
-''' <summary>J11 to J16 and J21 to J23: modules, tray, closing, confirm flag, portal e-mail, instances.</summary>
+''' <summary>Modules, tray, closing, confirm flag, portal e-mail, instances.</summary>
 Public Class ModulosTests
     Inherits TesteSessao
 

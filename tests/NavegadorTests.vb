@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>J4 to J10 and J20: the rest of Load behind the licence check, and the form's first events.</summary>
+''' <summary>The rest of Load behind the licence check, and the form's first events.</summary>
 Public Class NavegadorTests
     Inherits TesteSessao
 
