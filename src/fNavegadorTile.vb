@@ -819,11 +819,11 @@ Public Class fNavegadorTile
         sAbreModuloOpcional(sender)
     End Sub
 
-    Private Sub callBalloonTip(ByVal title As String, ByVal text As String, ByVal minutes As Short)
+    Private Sub callBalloonTip(ByVal title As String, ByVal text As String, ByVal seconds As Short)
         Me.NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
         Me.NotifyIcon1.BalloonTipTitle = title
         Me.NotifyIcon1.BalloonTipText = text
-        Me.NotifyIcon1.ShowBalloonTip(minutes * 1000)
+        Me.NotifyIcon1.ShowBalloonTip(seconds * 1000)
     End Sub
 
     Function PrevInstance() As Boolean
