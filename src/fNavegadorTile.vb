@@ -189,13 +189,13 @@ Public Class fNavegadorTile
         On Error Resume Next
 
         Dim ix As Int16
-        Dim flag As Boolean = False
+        Dim bModuloAtivo As Boolean = False
 
         If Not CRNavLib.gfLoginOK Then Exit Sub
 
         For ix = 0 To 19
             If CRNavLib.REGAPP(ix).Ativo Then
-                flag = True
+                bModuloAtivo = True
                 Exit For
             Else
                 Application.DoEvents()
@@ -204,7 +204,7 @@ Public Class fNavegadorTile
 
         If Me.mFechaParaAtualizacao Then
 
-            If flag = True Then
+            If bModuloAtivo = True Then
 
                 'Informa que a aplicação irá fechar
                 Call CRNavLib.NAV_sTrataFlagConfirmacao(1)
@@ -236,7 +236,7 @@ Public Class fNavegadorTile
 
         Else
 
-            If flag = True Then
+            If bModuloAtivo = True Then
 
                 If MessageBox.Show("Se encerrar todos os módulos serão fechados! Deseja continuar?", "Confirmação de Saída", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
