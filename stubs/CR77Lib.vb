@@ -88,15 +88,17 @@ Public Module CR77Lib
         Return HSIS.HelpFile
     End Function
 
-    ''' <summary>Shows the wait message on a thread of its own until that thread is ended.</summary>
+    ''' <summary>Shows the wait message until the thread that it gives is ended; the window belongs to the caller's thread.</summary>
     Public Function CR_sExibeMsg(pTipo As Integer, pTexto As String) As Thread
+        Dim frm As New Form With {.Text = pTexto, .Width = 320, .Height = 80, .StartPosition = FormStartPosition.CenterScreen, .ControlBox = False}
+        frm.Controls.Add(New Label With {.Text = pTexto, .Dock = DockStyle.Fill, .TextAlign = Drawing.ContentAlignment.MiddleCenter})
+        frm.Show()
+        Application.DoEvents()
         Dim thr As New Thread(Sub()
-                                  Dim frm As New Form With {.Text = pTexto, .Width = 320, .Height = 80, .StartPosition = FormStartPosition.CenterScreen, .ControlBox = False}
-                                  frm.Controls.Add(New Label With {.Text = pTexto, .Dock = DockStyle.Fill, .TextAlign = Drawing.ContentAlignment.MiddleCenter})
                                   Try
-                                      Application.Run(frm)
+                                      Thread.Sleep(Timeout.Infinite)
                                   Finally
-                                      frm.Dispose()
+                                      frm.BeginInvoke(New MethodInvoker(AddressOf frm.Close))
                                   End Try
                               End Sub)
         thr.IsBackground = True
